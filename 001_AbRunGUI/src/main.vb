@@ -466,7 +466,7 @@ Public Class main
 
         dirs = Directory.GetDirectories(My.Application.Info.DirectoryPath)
         For intdir = 0 To dirs.Length - 1
-            arg = dirs(intdir).Split("\".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+            arg = dirs(intdir).Split("\/".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
             Dim ult As String = arg(arg.Length - 1)
             If ult.Substring(0, 1) = "s" Then
                 listdir.Add(ult)
@@ -756,7 +756,7 @@ Public Class main
 
             System.IO.Directory.SetCurrentDirectory(filedir)
 
-            Dim siarg As String = arg & solver.Text
+            Dim siarg As String = arg & " " & solver.Text
 
 
             lancia(My.Application.Info.DirectoryPath & "\gui\SpringFilterGUI.exe", " """ & filedir & "\" & filen & ".inp""" & siarg)

@@ -317,6 +317,7 @@ Public Class Form1
             .NumberFormat.NumberDecimalSeparator = "."
             .NumberFormat.NumberGroupSeparator = ""
         End With
+        Threading.Thread.CurrentThread.CurrentCulture = myCulture
 
         Me.Text = titolo
 
