@@ -191,17 +191,32 @@ Public Class AbRunGUITests
     End Sub
 
     <Test>
-    Public Sub SpringsResults_StartsSpringFilterGUIWithInpModeAndSolver()
+    Public Sub SpringsResults_StartsSpringFilterGUIOnTheInpInItsMode()
+        Dim gui = Path.Combine(bin, "gui")
+        Directory.CreateDirectory(gui)
+        For Each name In {"SpringFilterGUI.exe", "ZedGraph.dll"}
+            File.Copy(Path.Combine(bin, name), Path.Combine(gui, name), True)
+        Next
         Dim dir = NewFolder()
-        Dim record = Path.Combine(dir, "args.txt")
-        Recorder(Path.Combine(bin, "gui", "SpringFilterGUI.exe"), record)
+        Dim inp = WriteInp(dir, "two", {100, 250})
+        Solve(dir, "job=two")
         Dim a = Open()
-        Drop(a, "analisi_DragDrop", WriteInp(dir, "two", {100, 250}))
+        Drop(a, "analisi_DragDrop", inp)
         a.comboc.Checked = True
         a.compMas.Checked = True
-        a.Button2.PerformClick()
-        Assert.That(WaitFor(Function() File.Exists(record), 5))
-        Assert.That(File.ReadAllLines(record), [Is].EqualTo({dir & "\two.inp", "comboM", "abq691"}))
+        Try
+            a.Button2.PerformClick()
+            Dim csv = Path.Combine(dir, "two_SPRINGS.CSV")
+            Assert.That(WaitFor(Function() File.Exists(csv), 20), "the filter ran")
+            Assert.That(File.ReadAllLines(csv)(0), [Is].EqualTo("Time;U;N101;U;V101;U;N102;U;V102"))
+        Finally
+            For Each p In Process.GetProcesses()
+                Try
+                    If File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("SpringFilterGUI.exe") Then p.Kill()
+                Catch ex As Exception
+                End Try
+            Next
+        End Try
     End Sub
 
     <Test>
