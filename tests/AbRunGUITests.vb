@@ -101,6 +101,17 @@ Public Class AbRunGUITests
     End Sub
 
     <Test>
+    Public Sub LowerBox_TakesASolverOutputThatIsStillEmpty()
+        Dim dir = NewFolder()
+        Dim a = Open()
+        Drop(a, "analisi_DragDrop", WriteInp(dir, "two", {100}))
+        File.WriteAllText(Path.Combine(dir, "two.rtemp"), "")
+        a.anmon.Text = "before"
+        Assert.That(WaitFor(Function() a.anmon.Text <> "before", 7))
+        Assert.That(a.anmon.Text, [Is].Empty)
+    End Sub
+
+    <Test>
     Public Sub RunAnalysis_WithCompiler_WritesEnvAndSetsPathVariables()
         Dim dir = NewFolder()
         File.WriteAllText(Path.Combine(dir, "umat.for"), "")

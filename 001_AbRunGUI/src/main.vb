@@ -652,7 +652,7 @@ Public Class main
                 Dim i As Integer = 1
                 Dim arrayr As String()
                 ReDim arrayr(-1)
-                ReDim Preserve arrayr(1)
+                ReDim Preserve arrayr(0)
                 arrayr(0) = anmon.Text
                 While readerstream.Peek <> -1
                     ReDim Preserve arrayr(i)
