@@ -218,7 +218,7 @@ Public Class AbRunGUITests
         Try
             a.Button2.PerformClick()
             Dim csv = Path.Combine(dir, "two_SPRINGS.CSV")
-            Assert.That(WaitFor(Function() File.Exists(csv), 20), "the filter ran")
+            Assert.That(WaitFor(Function() File.Exists(csv) AndAlso File.ReadAllText(csv).Contains(vbLf), 20), "the filter ran")
             Assert.That(File.ReadAllLines(csv)(0), [Is].EqualTo("Time;U;N101;U;V101;U;N102;U;V102"))
         Finally
             For Each p In Process.GetProcesses()
@@ -241,7 +241,7 @@ Public Class AbRunGUITests
             Dim a = Open()
             Drop(a, "analisi_DragDrop", WriteInp(dir, "two", {100}))
             a.Button1.PerformClick()
-            Assert.That(WaitFor(Function() File.Exists(record), 5))
+            Assert.That(WaitFor(Function() File.Exists(record) AndAlso File.ReadAllText(record).Contains(vbLf), 5))
             Assert.That(File.ReadAllText(record).Trim(), [Is].EqualTo(Path.Combine(dir, "two.inp")))
         Finally
             Environment.SetEnvironmentVariable("PATH", oldPath)
