@@ -132,7 +132,7 @@ Public Class AbRunGUITests
     End Sub
 
     <Test>
-    Public Sub RunAnalysis_WithFaults_FindErrorsCountsThemAndSearchFinds()
+    Public Sub RunAnalysis_WithFaults_FindErrorsCountsThemSearchFindsAndCopies()
         Dim dir = NewFolder()
         Dim a = Open()
         a.ojob.Checked = True
@@ -147,6 +147,10 @@ Public Class AbRunGUITests
         a.searchbox.Text = "MISSING.inp"
         a.seek.PerformClick()
         Assert.That(a.stamon.SelectedText, [Is].EqualTo("missing.inp"))
+        a.CopySelectedToolStripMenuItem.PerformClick()
+        Assert.That(Clipboard.GetText(), [Is].EqualTo("missing.inp"))
+        a.CopyToolStripMenuItem.PerformClick()
+        Assert.That(Clipboard.GetText(), [Is].EqualTo(a.stamon.Text))
     End Sub
 
     <Test>
