@@ -112,18 +112,24 @@ Public Class AbRunGUITests
     End Sub
 
     <Test>
-    Public Sub RunAnalysis_WithCompiler_WritesEnvAndSetsPathVariables()
+    Public Sub RunAnalysis_WithCompilerAndSelectedSubroutine_WritesEnvSetsPathVariablesKeepsTheSubroutine()
         Dim dir = NewFolder()
-        File.WriteAllText(Path.Combine(dir, "umat.for"), "")
+        Dim umat = Path.Combine(dir, "umat.for")
+        File.WriteAllText(umat, "      SUBROUTINE UMAT")
         Dim pathFile = Path.Combine(bin, "path-" & My.Computer.Name & ".txt")
         File.WriteAllText(pathFile, "# variables" & vbLf & "ABRUN_TEST_LIB" & vbTab & dir & ";" & vbLf)
         Try
             Dim a = Open()
-            a.user.Text = "umat"
+            Drop(a, "analisi_DragDrop", WriteInp(dir, "comp", {100}))
+            a.openuser.FileName = umat
+            a.selrout.PerformClick()
+            Assert.That(a.user.Text, [Is].EqualTo("umat"))
             a.usecomp.Checked = True
             a.dbg.Checked = True
-            Run(a, WriteInp(dir, "comp", {100}))
-            Assert.That(WaitFor(Function() File.Exists(Path.Combine(dir, "comp.odb"))), "results")
+            Run(a)
+            Assert.That(WaitFor(Function() File.Exists(Path.Combine(dir, "comp.LOG")) AndAlso
+                                    File.ReadAllText(Path.Combine(dir, "comp.LOG")).Contains("COMPLETED")), "completed")
+            Assert.That(File.ReadAllText(umat), [Is].EqualTo("      SUBROUTINE UMAT"))
             Assert.That(File.ReadAllText(Path.Combine(dir, "abaqus_v6.env")), Does.Contain("'/debug'").And.Contain("/machine:X86"))
             Assert.That(Environment.GetEnvironmentVariable("ABRUN_TEST_LIB"), Does.StartWith(dir & ";"))
         Finally

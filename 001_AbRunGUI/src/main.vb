@@ -357,7 +357,7 @@ Public Class main
         If stato <> "Running" Then
             Dim jobcomm As String = ""
             If usecomp.Checked Then
-                If openuser.FileName <> "" AndAlso Not openuser.FileName = dir & "\" & IO.Path.GetFileName(openuser.FileName) Then
+                If openuser.FileName <> "" AndAlso Not IO.Path.GetDirectoryName(openuser.FileName) = dir Then
                     File.Copy(openuser.FileName, dir & "\" & IO.Path.GetFileName(openuser.FileName), True)
                 End If
                 jobcomm = " user=" & user.Text
