@@ -56,7 +56,7 @@ Public Class AbRunGUITests
         a.user.Text = "umat"
         a.usecomp.Checked = True
         a.saveABR.FileName = Path.Combine(dir, "list.abr")
-        Answer("OK")
+        Answer("Save")
         a.Button7.PerformClick()
 
         Dim b = Open(Path.Combine(dir, "list.abr"))
@@ -66,6 +66,23 @@ Public Class AbRunGUITests
         Assert.That(b.a612.Checked And b.comboc.Checked And b.usecomp.Checked)
         Assert.That({b.solver.Text, b.ncpu.Value.ToString(), b.user.Text}, [Is].EqualTo({"abq6121", "3", "umat"}))
         Assert.That(b.Text, Does.EndWith(" - list"))
+
+        File.Delete(Path.Combine(dir, "list.abr"))
+        Answer("Cancel")
+        a.Button7.PerformClick()
+        Assert.That(File.Exists(Path.Combine(dir, "list.abr")), [Is].False, "a cancelled save writes nothing")
+    End Sub
+
+    <Test>
+    Public Sub Start_WithARoutineFolderHoldingNoObj_SaysSo()
+        Dim empty = Path.Combine(bin, "sEmpty")
+        Directory.CreateDirectory(empty)
+        Try
+            Dim a = Open()
+            Assert.That(Messages, [Is].EqualTo({"Any routine included in this program."}))
+        Finally
+            Directory.Delete(empty)
+        End Try
     End Sub
 
     <Test>
@@ -206,9 +223,15 @@ Public Class AbRunGUITests
         Dim job = New Process()
         job.StartInfo = New ProcessStartInfo("abq691", "job=long") With {.WorkingDirectory = dir, .UseShellExecute = False}
         job.Start()
-        Assert.That(WaitFor(Function() File.Exists(Path.Combine(dir, "long.lck")), 5))
+        File.Copy("/bin/sleep", Path.Combine(dir, "Python"))
+        Dim python = Process.Start(Path.Combine(dir, "Python"), "30")
+        Assert.That(WaitFor(Function() Status(a) = "Running", 5))
+        Answer("Yes")
         a.Close()
+        Assert.That(Messages, [Is].EqualTo({"One or more analyses are running. Stop them?"}))
         Assert.That(job.WaitForExit(5000), "taskkill ended the solver")
+        Assert.That(python.WaitForExit(1000), [Is].False, "another program's Python is left running")
+        python.Kill()
     End Sub
 
     <Test>
@@ -249,10 +272,14 @@ Public Class AbRunGUITests
         Environment.SetEnvironmentVariable("PATH", Path.Combine(dir, "editor") & ":" & oldPath)
         Try
             Dim a = Open()
-            Drop(a, "analisi_DragDrop", WriteInp(dir, "two", {100}))
+            Drop(a, "analisi_DragDrop", WriteInp(dir, "two", {100}, "*INCLUDE, INPUT=part.inp" & vbLf))
             a.Button1.PerformClick()
             Assert.That(WaitFor(Function() File.Exists(record) AndAlso File.ReadAllText(record).Contains(vbLf), 5))
             Assert.That(File.ReadAllText(record).Trim(), [Is].EqualTo(Path.Combine(dir, "two.inp")))
+
+            a.incl.SelectedIndex = 0
+            Assert.That(WaitFor(Function() File.ReadAllLines(record).Length = 2, 5))
+            Assert.That(File.ReadAllLines(record)(1), [Is].EqualTo(Path.Combine(dir, "part.inp")))
         Finally
             Environment.SetEnvironmentVariable("PATH", oldPath)
         End Try
@@ -263,7 +290,9 @@ Public Class AbRunGUITests
         Dim dir = NewFolder()
         Dim inp = WriteInp(dir, "two", {100, 250})
         Solve(dir, "job=two")
-        File.WriteAllText(Path.Combine(dir, "post.py"), "print('post')" & vbLf)
+        Dim post = Path.Combine(dir, "scripts", "post.py")
+        Directory.CreateDirectory(Path.GetDirectoryName(post))
+        File.WriteAllText(post, "print('post')" & vbLf)
         Dim record = Path.Combine(dir, "cae.txt")
         Dim a = Open()
         Drop(a, "analisi_DragDrop", inp)
@@ -271,14 +300,14 @@ Public Class AbRunGUITests
         a.Button4.PerformClick()
         Assert.That(WaitFor(Function() File.Exists(record) AndAlso File.ReadAllText(record).Contains("spring 102: largest force 250"), 5))
 
-        Drop(a, "Button5_dragdrop", Path.Combine(dir, "post.py"))
-        Assert.That(a.analisi.Rows(0).Cells("Python").Value, [Is].EqualTo("post.py"))
+        Drop(a, "Button5_dragdrop", post)
+        Assert.That(a.analisi.Rows(0).Cells("Python").Value, [Is].EqualTo(post))
         a.screxec.PerformClick()
-        Assert.That(WaitFor(Function() File.ReadAllText(record).Contains("ran script post.py"), 5))
+        Assert.That(WaitFor(Function() File.ReadAllText(record).Contains("ran script " & post), 5), File.ReadAllText(record))
         a.a651.Checked = True
         a.solver.Text = Path.Combine(dir, "solver")
         a.screxec.PerformClick()
-        Assert.That(WaitFor(Function() File.ReadAllText(record).Contains("replay=post.py"), 5))
+        Assert.That(WaitFor(Function() File.ReadAllText(record).Contains("replay=" & post), 5))
 
         a.UnloadpyToolStripMenuItem.PerformClick()
         Answer("OK")

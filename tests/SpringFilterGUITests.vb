@@ -69,6 +69,11 @@ Public Class SpringFilterGUITests
         f.Button1.PerformClick()
         Assert.That({f.xval.Text, f.yval.Text}, [Is].EqualTo({"0.5", "10"}))
         Assert.That(f.zgc1.GraphPane.CurveList.Count, [Is].EqualTo(2))
+        f.timesel.Text = "end"
+        Invoke(f, "timesel_Return", f.timesel, New KeyPressEventArgs(Chr(13)))
+        Assert.That(f.zgc1.GraphPane.CurveList.Count, [Is].EqualTo(1), "no number, no point")
+        f.timesel.Text = "0.5"
+        f.Button1.PerformClick()
         f.Button2.PerformClick()
         Assert.That(f.zgc1.GraphPane.CurveList.Count, [Is].EqualTo(1))
     End Sub
@@ -78,13 +83,18 @@ Public Class SpringFilterGUITests
         Dim dir = NewFolder()
         Dim f = Open(WriteCsv(dir), "single")
         f.listb.SelectedIndex = 1
-        f.saveimage.FileName = Path.Combine(dir, "plot.png")
-        Answer("No")
+        f.saveimage.FileName = Path.Combine(dir, "plot.bmp")
+        Answer("Save")
         f.exportIMG.PerformClick()
-        Using img = Drawing.Image.FromFile(Path.Combine(dir, "plot.png"))
+        Using img = Drawing.Image.FromFile(Path.Combine(dir, "plot.bmp"))
             Assert.That(img.Width, [Is].GreaterThan(0))
         End Using
+        File.Delete(Path.Combine(dir, "plot.bmp"))
+        Answer("Cancel")
+        f.exportIMG.PerformClick()
+        Assert.That(File.Exists(Path.Combine(dir, "plot.bmp")), [Is].False, "a cancelled export writes nothing")
 
+        Answer("No")
         f.extrSV.PerformClick()
         Assert.That(Messages, [Is].EqualTo({"CSV file created! Open it?"}))
         Assert.That(File.ReadAllLines(Path.Combine(dir, "springs_spring_12.csv")), [Is].EqualTo({"U;F", "0;0", "0.5;10", "1.5;40"}))

@@ -9,8 +9,8 @@ Module Ui
     Private reply As String = "OK"
     Private WithEvents closer As New Timer With {.Interval = 150}
 
-    ''' <summary>From now on, answers each message box with the button of that text and closes
-    ''' each file dialog unanswered (so the file name set before it stays).</summary>
+    ''' <summary>From now on, answers each message box and file dialog with the button of that
+    ''' text (a file dialog takes the file name set before it); one without it is closed.</summary>
     Sub Answer(buttonText As String)
         reply = buttonText
         Messages.Clear()
@@ -26,7 +26,8 @@ Module Ui
                 Dim b = buttons.FirstOrDefault(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = reply)
                 If b IsNot Nothing Then b.PerformClick() Else f.Close()
             ElseIf kind.Name = "DialogForm" Then
-                f.Close()
+                Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = reply)
+                If b IsNot Nothing Then b.PerformClick() Else f.Close()
             End If
         Next
     End Sub

@@ -324,7 +324,7 @@ Public Class main
                         Next
 
                         If Not envSet Then
-                            Environment.SetEnvironmentVariable(varsub(0), varsub(1) & Environment.GetEnvironmentVariable(varsub(0)))
+                            Environment.SetEnvironmentVariable(varsub(0), varsub(1).TrimEnd(";"c) & ";" & Environment.GetEnvironmentVariable(varsub(0)))
                         End If
                     End If
                 End If
@@ -387,14 +387,12 @@ Public Class main
         Else
             MsgBox(job & " is already running!")
         End If
-        analisi.SelectedRows(0).Cells(2).Value = "Running"
+        analisi.Rows(indice).Cells(2).Value = "Running"
 
     End Sub
 
     Private Sub inpbutt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles inpbutt.Click
-        openinp.ShowDialog()
-
-        If openinp.FileName <> "" Then
+        If openinp.ShowDialog() = DialogResult.OK Then
             Dim nomefile As String
 
             For Each nomefile In openinp.FileNames
@@ -436,8 +434,10 @@ Public Class main
         If IsAdmin() Then
             sk = My.Computer.Registry.ClassesRoot.CreateSubKey("." & ext)
             sk.SetValue("", ext, RegistryValueKind.String)
+            sk.Close()
             sk = My.Computer.Registry.ClassesRoot.CreateSubKey(ext & "\shell\open\command")
             sk.SetValue("", Application.ExecutablePath & " ""%l"" ", RegistryValueKind.String)
+            sk.Close()
         End If
     End Sub
 
@@ -496,17 +496,15 @@ Public Class main
             For f = 0 To listdir.Count - 1
                 Dim dir As New IO.DirectoryInfo(My.Application.Info.DirectoryPath & "\" & listdir.Item(f).ToString)
                 listafiles = dir.GetFiles("*.obj")
-                If listafiles.Length > 0 Then
-                    flagobj = flagobj And temp
-                End If
+                temp = listafiles.Length > 0
+                flagobj = flagobj And temp
 
-                multir.Add(routs.Items.Item(f), listafiles(0).FullName)
+                If temp Then multir.Add(routs.Items.Item(f), listafiles(0).FullName)
 
                 listafiles = dir.GetFiles("standardU.dll")
 
-                If listafiles.Length > 0 Then
-                    flagdll = flagdll And temp
-                End If
+                temp = listafiles.Length > 0
+                flagdll = flagdll And temp
             Next
 
             If Not flagobj Then
@@ -711,21 +709,24 @@ Public Class main
 
         term.StartInfo.FileName = "taskkill"
 
-        term.StartInfo.Arguments = "/F /FI ""IMAGENAME eq abq6121.exe*"""
+        ' /T ends each solver with the processes it started (its Python driver, standard.exe).
+        term.StartInfo.Arguments = "/F /T /FI ""IMAGENAME eq abq6121.exe*"""
         term.StartInfo.CreateNoWindow = True
         term.StartInfo.UseShellExecute = True
         term.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         term.Start()
 
-        term.StartInfo.Arguments = "/F /FI ""IMAGENAME eq abq691.exe*"""
-        term.Start()
-
-        term.StartInfo.Arguments = "/F /FI ""IMAGENAME eq Python.exe*"""
+        term.StartInfo.Arguments = "/F /T /FI ""IMAGENAME eq abq691.exe*"""
         term.Start()
 
     End Sub
 
     Private Sub closingPrg() Handles MyBase.FormClosing
+        Dim running As Boolean = False
+        For i As Integer = 0 To analisi.Rows.Count - 1
+            If analisi.Rows(i).Cells(2).Value = "Running" Then running = True
+        Next
+        If running AndAlso MessageBox.Show("One or more analyses are running. Stop them?", titolo, MessageBoxButtons.YesNo) = DialogResult.No Then Exit Sub
         terminaABQ()
     End Sub
 
@@ -886,7 +887,7 @@ Public Class main
                 End If
 
                 System.IO.Directory.SetCurrentDirectory(filedir)
-                lancia(solver.Text, guic & scriptp, "")
+                lancia(solver.Text, guic & """" & scriptp & """", "")
             Else
                 MsgBox("To load a script drag it into this button!")
             End If
@@ -909,9 +910,9 @@ Public Class main
 
                 Dim filetoadd() As String = e.Data.GetData(DataFormats.FileDrop)
 
-                If filetoadd(0).Contains("py") Then
+                If filetoadd(0).ToLower.EndsWith(".py") Or filetoadd(0).ToLower.EndsWith(".rpy") Then
                     script = filetoadd(0)
-                    analisi.SelectedRows(0).Cells("Python").Value = System.IO.Path.GetFileName(script)
+                    analisi.SelectedRows(0).Cells("Python").Value = script
                 Else
                     MsgBox("Please add only Python scripts (*.py or *.rpy)")
                 End If
@@ -933,7 +934,7 @@ Public Class main
     End Sub
 
     Private Sub incl_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles incl.SelectedIndexChanged
-        If analisi.SelectedRows.Count >= 1 And incl.SelectedItem.ToString <> "" Then
+        If analisi.SelectedRows.Count >= 1 AndAlso incl.SelectedItem IsNot Nothing AndAlso incl.SelectedItem.ToString <> "" Then
             Dim filedir As String = analisi.SelectedRows.Item(0).Cells(1).Value
 
             lancia(My.Application.Info.DirectoryPath & "\scite.exe", " """ & filedir & "\" & incl.SelectedItem.ToString & """")
@@ -966,10 +967,7 @@ Public Class main
 
             openinp.InitialDirectory = filedir
         End If
-        openinp.ShowDialog()
-
-
-        If openinp.FileName <> "" Then
+        If openinp.ShowDialog() = DialogResult.OK Then
             res = openinp.FileName
             Dim filename As String = System.IO.Path.GetFileNameWithoutExtension(res)
             oldjob.Text = filename
@@ -997,9 +995,7 @@ Public Class main
         End If
 
         If analisi.Rows.Count > 0 Then
-            saveABR.ShowDialog()
-
-            If saveABR.FileName <> "" Then
+            If saveABR.ShowDialog() = DialogResult.OK Then
 
                 Dim writerabr As StreamWriter = New StreamWriter(saveABR.FileName, False)
                 Dim i As Integer
@@ -1137,7 +1133,7 @@ Public Class main
                     analisi.Rows(i).Cells(4).Value = False
                     running = True
                     Exit For
-                ElseIf batc And stato = "Idle" Then
+                ElseIf batc And stato = "Idle" And firstbat = -1 Then
                     firstbat = i
                     running = False
                 ElseIf stato = "Idle" Then
@@ -1181,10 +1177,10 @@ Public Class main
             Dim i As Integer
 
             For i = 0 To stam.Count - 1
-                it = it + stam.Item(i).Length + 2 '2 for the Chr(13)...
                 If stam.Item(i).ToLower.Contains("error") Then
                     errlett.Add(it)
                 End If
+                it = it + stam.Item(i).Length + 2 '2 for the Chr(13)...
             Next
 
             errors.Text = errlett.Count
@@ -1205,16 +1201,16 @@ Public Class main
     End Sub
 
     Private Sub UnloadpyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnloadpyToolStripMenuItem.Click
-        analisi.SelectedRows(0).Cells("Python").Value = ""
+        If analisi.SelectedRows.Count >= 1 Then analisi.SelectedRows(0).Cells("Python").Value = ""
     End Sub
 
     Private Sub EditpyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditpyToolStripMenuItem.Click
 
-        If analisi.SelectedRows.Count >= 1 And analisi.SelectedRows.Item(0).Cells("Python").Value <> "" Then
+        If analisi.SelectedRows.Count >= 1 AndAlso analisi.SelectedRows.Item(0).Cells("Python").Value <> "" Then
             Dim filepy As String = analisi.SelectedRows.Item(0).Cells("Python").Value
             Dim filedir As String = analisi.SelectedRows.Item(0).Cells(1).Value
 
-            lancia(My.Application.Info.DirectoryPath & "\scite.exe", " """ & filedir & "\" & filepy & """")
+            lancia(My.Application.Info.DirectoryPath & "\scite.exe", " """ & IO.Path.Combine(filedir, filepy) & """")
         End If
 
     End Sub

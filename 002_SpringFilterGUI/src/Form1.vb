@@ -72,12 +72,12 @@ Public Class Form1
             resizeplot()
             CreateGraph(zgc1, list, "Spring " & listb.Items.Item(listb.SelectedIndex), "Disp", "Force")
 
-            If timeActive = True Then
+            If timeActive = True AndAlso IsNumeric(timesel.Text) Then
 
                 Dim listpoint As New ZedGraph.PointPairList
                 ' Series index i1 is taken as the time index, which holds only while both lists
                 ' were filled row by row. Index 0 is never matched, and the time must equal the
-                ' typed value exactly.
+                ' typed value exactly. A time that is not a number marks no point.
                 For i1 As Integer = 1 To timeSerie.Count - 1
                     If timeSerie.Item(i1) = CDbl(timesel.Text) Then
                         listpoint.Add(tabelle.Item(curr).vX.Item(i1), tabelle.Item(curr).vY.Item(i1))
@@ -148,6 +148,7 @@ Public Class Form1
             values = objReader.ReadLine.Split(separator.ToCharArray, StringSplitOptions.None)
         Catch ex As Exception
             MsgBox("CSV reading error.")
+            objReader.Close()
             Exit Sub
         End Try
 
@@ -195,10 +196,11 @@ Public Class Form1
             fields = objReader.ReadLine.Split(separator.ToCharArray, StringSplitOptions.RemoveEmptyEntries)
 
             Try
-                ' A row whose time does not parse adds no time but can still add points. After
-                ' that, time index and point index no longer match.
+                ' A row whose time does not parse is skipped, so time index and point index
+                ' keep matching.
                 timeSerie.Add(CDbl(fields(0)))
             Catch ex As Exception
+                Continue While
             End Try
 
             For i As Integer = 0 To mollel.Count - 1
@@ -208,8 +210,11 @@ Public Class Form1
                     If fields.Length >= mollel.Count * 2 Then
                         ' Column 1 + 2i is displacement and 2 + 2i is force for the i-th spring.
                         ' The key is the header cell above the force column.
-                        tabelle.Item(values(2 + i * 2)).vX.Add(CDbl(fields(1 + i * 2)))
-                        tabelle.Item(values(2 + i * 2)).vY.Add(CDbl(fields(1 + i * 2 + 1)))
+                        ' Both are parsed before either is added, so vX and vY stay parallel.
+                        Dim dX As Double = CDbl(fields(1 + i * 2))
+                        Dim dY As Double = CDbl(fields(1 + i * 2 + 1))
+                        tabelle.Item(values(2 + i * 2)).vX.Add(dX)
+                        tabelle.Item(values(2 + i * 2)).vY.Add(dY)
                     End If
                 Catch ex As Exception
 
@@ -268,8 +273,7 @@ Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exportIMG.Click
         Dim myPane As GraphPane = zgc1.GraphPane
-        saveimage.ShowDialog()
-        If saveimage.FileName <> "" Then
+        If saveimage.ShowDialog() = Windows.Forms.DialogResult.OK Then
             myPane.GetImage().Save(saveimage.FileName)
         End If
     End Sub
@@ -342,7 +346,7 @@ Public Class Form1
                     comboc.Visible = False
                 End If
             End If
-            fileinpg = My.Application.CommandLineArgs(0)
+            fileinpg = Path.GetFullPath(My.Application.CommandLineArgs(0))
             Cursor = Cursors.WaitCursor
             If Path.GetExtension(fileinpg).ToLower = ".csv" Then
                 readCSV(fileinpg)
@@ -378,7 +382,7 @@ Public Class Form1
         lancio.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         Directory.SetCurrentDirectory(Path.GetDirectoryName(Myfile))
         Dim args As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ """ & Path.GetDirectoryName(Myfile) & "\" & Path.GetFileNameWithoutExtension(Myfile) & """"
-        Dim argsView As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ " & Path.GetFileNameWithoutExtension(Myfile)
+        Dim argsView As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ """ & Path.GetFileNameWithoutExtension(Myfile) & """"
         ' The solver command gets the filter executable path and the job name without extension.
         ' It runs in the input folder and blocks the UI until it exits.
         lancio.StartInfo.Arguments = argsView
@@ -394,7 +398,7 @@ Public Class Form1
 
     Private Sub extrCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles extrSV.Click
         If listb.SelectedItems.Count > 0 Then
-            If fileinpg <> "" And fileinpg.Contains(".inp") Then
+            If fileinpg <> "" And Path.GetExtension(fileinpg).ToLower = ".inp" Then
                 Dim numMolla As Integer
                 If comboc.Checked Or comboM.Checked Then
                     ' In combo modes the entry's first character is dropped before the number is
@@ -411,7 +415,7 @@ Public Class Form1
                 Dim lancio As New System.Diagnostics.Process
                 lancio.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 Directory.SetCurrentDirectory(Path.GetDirectoryName(fileinpg))
-                Dim args As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ " & numVars.Text & " " & Path.GetFileNameWithoutExtension(fileinpg) & " " & numMolla
+                Dim args As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ " & numVars.Text & " """ & Path.GetFileNameWithoutExtension(fileinpg) & """ " & numMolla
                 lancio.StartInfo.Arguments = args
                 lancio.StartInfo.FileName = absolver
                 lancio.StartInfo.WorkingDirectory = Path.GetDirectoryName(fileinpg)
@@ -560,16 +564,15 @@ Public Class Form1
     Private Sub sprDmax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sprDmax.Click
         Dim temp As String
         temp = sprDmax.Text
-        ' Non-numeric labels are trimmed before lookup. The substring pass in trovaMolla can still
-        ' match an entry that keeps its prefix.
-        If IsNumeric(temp) = False Then temp = temp.Trim("NV")
+        ' A label that is not a number and not an entry of the list is trimmed before lookup.
+        If IsNumeric(temp) = False And Not listb.Items.Contains(temp) Then temp = temp.Trim("NV")
         trovaMolla(temp)
     End Sub
 
     Private Sub sprFmax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sprFmax.Click
         Dim temp As String
         temp = sprFmax.Text
-        If IsNumeric(temp) = False Then temp = temp.Trim("NV")
+        If IsNumeric(temp) = False And Not listb.Items.Contains(temp) Then temp = temp.Trim("NV")
         trovaMolla(temp)
     End Sub
 
