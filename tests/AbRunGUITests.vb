@@ -300,7 +300,7 @@ Public Class AbRunGUITests
         a.Button4.PerformClick()
         Assert.That(WaitFor(Function() File.Exists(record) AndAlso File.ReadAllText(record).Contains("spring 102: largest force 250"), 5))
 
-        Drop(a, "Button5_dragdrop", post)
+        Drop(a, "screxec_DragDrop", post)
         Assert.That(a.analisi.Rows(0).Cells("Python").Value, [Is].EqualTo(post))
         a.screxec.PerformClick()
         Assert.That(WaitFor(Function() File.ReadAllText(record).Contains("ran script " & post), 5), File.ReadAllText(record))

@@ -441,7 +441,7 @@ Public Class main
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim ci As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CreateSpecificCulture("en-us")
         ci.NumberFormat.NumberDecimalSeparator = "."
@@ -874,7 +874,7 @@ Public Class main
 
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles screxec.Click
+    Private Sub screxec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles screxec.Click
         If analisi.SelectedRows.Count >= 1 Then
             Dim filen As String = analisi.SelectedRows.Item(0).Cells(0).Value
             Dim filedir As String = analisi.SelectedRows.Item(0).Cells(1).Value
@@ -894,13 +894,13 @@ Public Class main
         End If
     End Sub
 
-    Private Sub Button5_dragenter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles screxec.DragEnter
+    Private Sub screxec_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles screxec.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.All
         End If
     End Sub
 
-    Private Sub Button5_dragdrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles screxec.DragDrop
+    Private Sub screxec_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles screxec.DragDrop
         If analisi.SelectedRows.Count >= 1 Then
 
             Dim filen As String = analisi.SelectedRows.Item(0).Cells(0).Value
@@ -922,7 +922,7 @@ Public Class main
         End If
     End Sub
 
-    Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If analisi.SelectedRows.Count >= 1 Then
             Dim filedir As String = analisi.SelectedRows.Item(0).Cells(1).Value
             System.Diagnostics.Process.Start(filedir)
@@ -955,7 +955,7 @@ Public Class main
         Return risultato
     End Function
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oldsel.Click
+    Private Sub oldsel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oldsel.Click
         Dim filen, filedir, stato As String
         Dim res As String
 
@@ -987,7 +987,7 @@ Public Class main
         End If
     End Sub
 
-    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
 
         If analisi.SelectedRows.Count >= 1 Then
             Dim filedir As String = analisi.SelectedRows.Item(0).Cells(1).Value

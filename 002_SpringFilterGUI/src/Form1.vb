@@ -97,7 +97,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub fileconv_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles listb.DragEnter
+    Private Sub listb_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles listb.DragEnter
         If e.Data.GetDataPresent(Windows.Forms.DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.All
         End If
@@ -263,7 +263,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles resizebutt.Click
+    Private Sub resizebutt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles resizebutt.Click
         If (listb.Items.Count <> 0) And (listb.SelectedIndex <> -1) Then
             zgc1.GraphPane.CurveList.Clear()
             resizeplot()
@@ -271,7 +271,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exportIMG.Click
+    Private Sub exportIMG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exportIMG.Click
         Dim myPane As GraphPane = zgc1.GraphPane
         If saveimage.ShowDialog() = Windows.Forms.DialogResult.OK Then
             myPane.GetImage().Save(saveimage.FileName)
@@ -556,7 +556,7 @@ Public Class Form1
         listb_SelectedIndexChanged(Me, System.EventArgs.Empty)
     End Sub
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         timeActive = False
         listb_SelectedIndexChanged(Me, System.EventArgs.Empty)
     End Sub
