@@ -138,10 +138,6 @@ Public Class main
 
     Private Sub runbutt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles runbutt.Click
 
-        Dim inp As String
-        Dim result As String
-        Dim i As Integer
-        Dim stateLine As Boolean
 
         If analisi.Rows.Count = 0 Then Exit Sub
 
@@ -607,7 +603,6 @@ Public Class main
     Private Sub selrout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles selrout.Click
         Dim filep As String
         Dim filen As String
-        Dim dirname As String
 
         If analisi.SelectedRows.Count >= 1 Then
             filen = analisi.SelectedRows.Item(0).Cells(0).Value
@@ -805,7 +800,7 @@ Public Class main
             Dim filen As String = analisi.SelectedRows.Item(0).Cells(0).Value
             Dim filedir As String = analisi.SelectedRows.Item(0).Cells(1).Value
             System.IO.Directory.SetCurrentDirectory(filedir)
-            If Not (System.IO.File.Exists(filedir & "\" & filen & ".odb") = False) Then
+            If System.IO.File.Exists(filedir & "\" & filen & ".odb") Then
                 lancia(solver.Text, " cae database=" & filen & ".odb", "")
             End If
         End If

@@ -141,7 +141,6 @@ Public Class Form1
         Dim separator As String = ";"
         Dim values() As String
         Dim fields() As String
-        ReDim values(10000)
         Dim strline As Integer
 
         Try
@@ -381,11 +380,10 @@ Public Class Form1
 
         lancio.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         Directory.SetCurrentDirectory(Path.GetDirectoryName(Myfile))
-        Dim args As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ """ & Path.GetDirectoryName(Myfile) & "\" & Path.GetFileNameWithoutExtension(Myfile) & """"
-        Dim argsView As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ """ & Path.GetFileNameWithoutExtension(Myfile) & """"
+        Dim args As String = " """ & My.Application.Info.DirectoryPath & "\" & exename & """ """ & Path.GetFileNameWithoutExtension(Myfile) & """"
         ' The solver command gets the filter executable path and the job name without extension.
         ' It runs in the input folder and blocks the UI until it exits.
-        lancio.StartInfo.Arguments = argsView
+        lancio.StartInfo.Arguments = args
         lancio.StartInfo.FileName = absolver
         lancio.StartInfo.WorkingDirectory = Path.GetDirectoryName(Myfile)
 
@@ -473,11 +471,11 @@ Public Class Form1
     End Sub
 
     Private Sub sprnum_Return(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles sprnum.KeyPress
-        If e.KeyChar = Chr(13) Then findbutt_Click(Me, System.EventArgs.Empty)
+        If e.KeyChar = ControlChars.Cr Then findbutt_Click(Me, System.EventArgs.Empty)
     End Sub
 
     Private Sub timesel_Return(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles timesel.KeyPress
-        If e.KeyChar = Chr(13) Then findtime_event(Me, System.EventArgs.Empty)
+        If e.KeyChar = ControlChars.Cr Then findtime_event(Me, System.EventArgs.Empty)
     End Sub
 
     Sub readCSV2(ByVal filename As String)
