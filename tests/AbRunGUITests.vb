@@ -195,9 +195,12 @@ Public Class AbRunGUITests
         Dim dir = NewFolder()
         Dim a = Open()
         Drop(a, "analisi_DragDrop", WriteInp(dir, "b1", {100}, increment:="0.25"), WriteInp(dir, "b2", {200}),
-             WriteInp(dir, "b3", {300}, increment:="0.25"))
+             WriteInp(dir, "b3", {300}, increment:="0.25"), WriteInp(dir, "bad", {100}, "*INCLUDE, INPUT=missing.inp" & vbLf))
         a.analisi.Rows(0).Cells("Batch").Value = True
         a.analisi.Rows(2).Cells("Batch").Value = True
+        a.analisi.Rows(3).Cells("Batch").Value = True
+        Dim record = Path.Combine(dir, "solver.txt")
+        a.solver.Text = Recorder(Path.Combine(dir, "solver"), record, "abq691")
         Dim both = False
         Run(a)
         Assert.That(a.runbutt.Enabled, [Is].False)
@@ -208,6 +211,7 @@ Public Class AbRunGUITests
         Assert.That(both, [Is].False)
         Assert.That(File.Exists(Path.Combine(dir, "b1.odb")) And File.Exists(Path.Combine(dir, "b3.odb")))
         Assert.That(File.Exists(Path.Combine(dir, "b2.LOG")), [Is].False)
+        Assert.That(File.ReadAllLines(record).Count(Function(l) l = "job=bad"), [Is].EqualTo(1), "the row with an error is started once")
     End Sub
 
     <Test>

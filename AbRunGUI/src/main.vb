@@ -205,6 +205,7 @@ Public Class main
         job = analisi.Rows(indice).Cells(0).Value
         dir = analisi.Rows(indice).Cells(1).Value
         stato = analisi.Rows(indice).Cells(2).Value
+        analisi.Rows(indice).Cells(4).Value = False 'avviata una volta sola nel batch
 
         If user.Text <> "" And usecomp.Checked Then
 
