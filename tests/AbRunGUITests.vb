@@ -21,6 +21,14 @@ Public Class AbRunGUITests
             If Not f.IsDisposed Then f.Close()
         Next
         forms.Clear()
+        ' Closing ends every solver through taskkill: the next test's own solver must not meet it.
+        WaitFor(Function() Process.GetProcesses().All(Function(p)
+                                                          Try
+                                                              Return Not File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("taskkill")
+                                                          Catch ex As Exception
+                                                              Return True
+                                                          End Try
+                                                      End Function), 10)
     End Sub
 
     Private Function Open(ParamArray args() As String) As main
