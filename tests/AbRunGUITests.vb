@@ -22,13 +22,7 @@ Public Class AbRunGUITests
         Next
         forms.Clear()
         ' Closing ends every solver through taskkill: the next test's own solver must not meet it.
-        WaitFor(Function() Process.GetProcesses().All(Function(p)
-                                                          Try
-                                                              Return Not File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("taskkill")
-                                                          Catch ex As Exception
-                                                              Return True
-                                                          End Try
-                                                      End Function), 10)
+        WaitFor(Function() ProcessesOf("taskkill").Count = 0, 10)
     End Sub
 
     Private Function Open(ParamArray args() As String) As main
@@ -266,9 +260,9 @@ Public Class AbRunGUITests
             Assert.That(WaitFor(Function() File.Exists(csv) AndAlso File.ReadAllText(csv).Contains(vbLf), 20), "the filter ran")
             Assert.That(File.ReadAllLines(csv)(0), [Is].EqualTo("Time;U;N101;U;V101;U;N102;U;V102"))
         Finally
-            For Each p In Process.GetProcesses()
+            For Each p In ProcessesOf("SpringFilterGUI.exe")
                 Try
-                    If File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("SpringFilterGUI.exe") Then p.Kill()
+                    p.Kill()
                 Catch ex As Exception
                 End Try
             Next

@@ -66,6 +66,18 @@ Module Ui
         Return m.Invoke(form, args)
     End Function
 
+    ''' <summary>The running processes whose command line holds the text.</summary>
+    Function ProcessesOf(text As String) As List(Of Process)
+        Dim found As New List(Of Process)
+        For Each p In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(text) Then found.Add(p)
+            Catch ex As Exception
+            End Try
+        Next
+        Return found
+    End Function
+
     ''' <summary>A new empty folder for one test's files.</summary>
     Function NewFolder() As String
         Dim dir = Path.Combine(Path.GetTempPath(), "abrun-tests", Guid.NewGuid().ToString("N"))
